@@ -90,8 +90,8 @@ Public Class Form1
         '元の画像を表示し続けるようにします
         If Me.TreeView1.SelectedNode.Text <> "タイトル" Then
             '選択された画像ファイルをPictureBoXに表示します
-            Dim imageInPicBox As System.Drawing.Image = New System.Drawing.Bitmap("\Program Files\data\" & _
-            CType(Me.imageFile.Item(Me.TreeView1.SelectedNode.Index), String))
+            Dim imageInPicBox As System.Drawing.Image = New System.Drawing.Bitmap(System.IO.Path.GetFullPath("\Program Files\data\" & _
+            CType(Me.imageFile.Item(Me.TreeView1.SelectedNode.Index), String)))
             'これでPictureBoxに表示するイメージができました
 
             Me.PictureBox1.Image = imageInPicBox
