@@ -62,9 +62,9 @@ Public Class Form1
             '<ファイル名>から</ファイル名>までが画像ファイル名なのでImageFile.ArrayListに加えます
             If Me.xReader.IsStartElement("ファイル名") = True Then
                 '見出しと表示する画像がセットになっていますので、加えた順番で見出しと対応します
-                'なお、ここの.add(Me.xReader.ReadElementString())で[ファイル名]から[/ファイル名]
+                'なお、ここの.add(Me.xReader.ReadString())で[ファイル名]から[/ファイル名]
                 'までの文字列を読み込んでくれます
-                Me.imageFile.Add(Me.xReader.ReadElementString)
+                Me.imageFile.Add(Me.xReader.ReadString)
             End If
 
             '<タイトル>から</タイトル>までが画像見出しなので、まずTreeNodeに加えます
@@ -72,7 +72,7 @@ Public Class Form1
                 ' Captions go under the heading in read order, so each caption's Index equals its
                 ' file name's position in imageFile; AfterSelect depends on this.
                 Me.TreeView1.Nodes(0).Nodes.Add( _
-                New System.Windows.Forms.TreeNode(Me.xReader.ReadElementString()))
+                New System.Windows.Forms.TreeNode(Me.xReader.ReadString()))
                 'TreeView1の0番目のノード（つまり[タイトル]のノード）にさらにノードを加えてます
             End If
         End While
@@ -94,8 +94,11 @@ Public Class Form1
             CType(Me.imageFile.Item(Me.TreeView1.SelectedNode.Index), String)))
             'これでPictureBoxに表示するイメージができました
 
+            Dim shownImage As System.Drawing.Image = Me.PictureBox1.Image
             Me.PictureBox1.Image = imageInPicBox
             'PictureBoxに画像を設定できました
+            ' The picture it replaces keeps its file open until disposed.
+            If Not shownImage Is Nothing Then shownImage.Dispose()
         End If
     End Sub
 End Class

@@ -4,6 +4,7 @@
 Public Class Form1Tests
 
     Private Shared ReadOnly Captions As String() = {"赤い四角", "青い四角", "緑の四角"}
+    Private Const DataFile As String = "\Program Files\data\SymbolImage.xml"
 
     Private Shared Function ShowForm1() As pocket2.Form1
         Dim form As New pocket2.Form1
@@ -37,6 +38,17 @@ Public Class Form1Tests
             Tree(form).SelectedNode = heading.Nodes(1)
             Xunit.Assert.Equal(New System.Drawing.Size(60, 50), Picture(form).Image.Size)
         End Using
+        ' Each file name and caption follows the one before it with nothing between them.
+        Dim shipped As String = System.IO.File.ReadAllText(DataFile)
+        System.IO.File.WriteAllText(DataFile, "<画像一覧><ファイル名>red.bmp</ファイル名><タイトル>赤い四角</タイトル><ファイル名>blue.bmp</ファイル名><タイトル>青い四角</タイトル></画像一覧>")
+        Try
+            Using form As pocket2.Form1 = ShowForm1()
+                Tree(form).SelectedNode = Tree(form).Nodes(0).Nodes(1)
+                Xunit.Assert.Equal(New System.Drawing.Size(60, 50), Picture(form).Image.Size)
+            End Using
+        Finally
+            System.IO.File.WriteAllText(DataFile, shipped)
+        End Try
     End Sub
 
     <Xunit.Fact>
